@@ -1,0 +1,55 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents Button1 As Button
+    Friend WithEvents DataGridView1 As DataGridView
+    Friend WithEvents TextBox1 As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents MenuStrip1 As MenuStrip
+    Friend WithEvents FileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents UpdateProfileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CheckBox1 As CheckBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Button2 As Button
+    Friend WithEvents Button3 As Button
+    Friend WithEvents CheckBox2 As CheckBox
+    Friend WithEvents CheckBox3 As CheckBox
+    Friend WithEvents CheckBox4 As CheckBox
+    Friend WithEvents CheckBox5 As CheckBox
+    Friend WithEvents CheckBox6 As CheckBox
+    Friend WithEvents UpdateWindowToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ResetDefaultsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents BackupSettingsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LoadSettingsFromFileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CheckBox7 As CheckBox
+    Friend WithEvents Button4 As Button
+    Friend WithEvents Button5 As Button
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents ProfilesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LoginToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LogoutToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents CreateManageToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents TrackBar1 As TrackBar
+    Friend WithEvents DataGridView2 As DataGridView
+    Friend WithEvents Label3 As Label
+    Friend WithEvents SaveCurrentTicketSheetToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ActivationToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents HowToSetupToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DataGridView3 As DataGridView
+    Friend WithEvents EditGTicketsProfileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents CheckBox8 As CheckBox
+    Friend WithEvents LoadGTicketsProfileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents BackupGTicketsProfileToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents DeleteGTicketsProfileToolStripMenuItem As ToolStripMenuItem
+End Class
