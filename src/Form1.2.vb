@@ -305,7 +305,6 @@ Partial Public Class Form1
         ' Text of one character or less is dropped from the note.
         If TextBox1.Text.Length > 1 Then
             PerformingNotes = TextBox1.Text
-            TextBox1.Text = ""
         End If
         PerformingNotes = PerformingNotes & " - Completed by " & Label6.Text
         ' The grid row index is used as both the sheet row and the DT row, so grid rows must match
@@ -594,7 +593,6 @@ Partial Public Class Form1
         progressbarUpdate(30)
 
         SendNote(DataGridView1.CurrentCell.RowIndex, AppendString)
-        TextBox1.Text = ""
 
         'EMAIL ADMINS-----------------------------------------------------------
 

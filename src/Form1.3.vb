@@ -17,7 +17,7 @@ Partial Public Class Form1
     Public GTPass As String
     Public VersionNumber
     Public ProfileZipLocation As String
-    Dim Player2 As WMPLib.WindowsMediaPlayer
+    Dim Player2 As New WMPLib.WindowsMediaPlayer
 
     ''' <summary>
     ''' Writes every file under ProfilesLocation into a password-protected zip at
@@ -455,7 +455,7 @@ Partial Public Class Form1
         Try
             Dim RegVERB As String = My.Computer.Registry.GetValue(HotKey, "VERB", Nothing)
             Dim RegVersionNumber As String = VersionNumber
-            If CheckForInternetConnectionO() = True Then
+            If CheckForInternetConnection() = True Then
                 NewVersion = AccessServer(ProgramNameSent, Comp_Lc_Nm_with_dash, 0)
                 Try
                     ' Strips the dots and then appends the digit 1 as text before converting, so

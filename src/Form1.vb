@@ -46,9 +46,9 @@ Partial Public Class Form1
     Public GoogleSheetName As String
     Public GoogleSheetChangeCompleteURL As String
 
-    Public DT As DataTable
-    Public DT2 As DataTable
-    Public DTp As DataTable
+    Public DT As New DataTable
+    Public DT2 As New DataTable
+    Public DTp As New DataTable
     Public AddingTo As Boolean
     Dim firstrun As Boolean
     Dim BodStringForAdminEmail As String
@@ -168,7 +168,7 @@ Partial Public Class Form1
         Dim expired As Boolean = False
         If Mid(Comp_Lc_Nm(), 1, 3) = "GTP" Then
             ProgramNameSent = ProgramName & " P"
-            If CheckForInternetConnectionO() = True Then
+            If CheckForInternetConnection() = True Then
                 Check_Reg_L_Files()
                 Dim cpky As String = AccessServer(ProgramNameSent, Comp_Lc_Nm_with_dash, 6)
                 If cpky = "" Or cpky = "Error Accessing Server" Then
@@ -220,7 +220,7 @@ Partial Public Class Form1
             End Try
 
             If Not expired Then
-                If CheckForInternetConnectionO() = True Then
+                If CheckForInternetConnection() = True Then
                     Check_Reg_L_Files()
                     Dim cpky As String = AccessServer(ProgramNameSent, Comp_Lc_Nm_with_dash, 6)
                     If cpky = "" Or cpky = "Error Accessing Server" Then
@@ -253,7 +253,7 @@ Partial Public Class Form1
     End Sub
 
     Public Sub CreateGoogleSheetChangeUrl()
-        GoogleSheetChangeCompleteURL = "https://script.google.com/macros/s/" & GoogleSheetScriptID & "/exec?set="
+        GoogleSheetChangeCompleteURL = My.Settings.GoogleScriptAddress & GoogleSheetScriptID & "/exec?set="
     End Sub
 
     Public Sub ExtractScriptID()
@@ -351,7 +351,7 @@ Partial Public Class Form1
     Public Shared Function CheckForInternetConnection() As Boolean
         Try
             Using client = New WebClient()
-                Using stream = client.OpenRead("http://www.google.com")
+                Using stream = client.OpenRead(My.Settings.InternetCheckAddress)
                     Return True
                 End Using
             End Using
@@ -422,11 +422,11 @@ Partial Public Class Form1
     End Function
 
     Sub ConvertSheetToDownload()
-        Dim part1 = "https://docs.google.com/spreadsheets/d/"
+        Dim part1 = My.Settings.GoogleSheetsAddress
         Dim part3 = "/edit?usp=sharing"
         GoogleSheetDownload = Replace(GoogleSheetURL, part1, "")
         GoogleSheetDownload = Replace(GoogleSheetDownload, part3, "")
-        GoogleSheetDownload = "https://docs.google.com/spreadsheets/d/" & GoogleSheetDownload & "/export?format=csv"
+        GoogleSheetDownload = My.Settings.GoogleSheetsAddress & GoogleSheetDownload & "/export?format=csv"
 
     End Sub
 

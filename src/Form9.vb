@@ -76,7 +76,7 @@ If you would like to purchase a new lisense please click the purchase button in 
         Next
         Form12.Show()
         Form1.TheCenter(Form12)
-        If Form1.CheckForInternetConnectionO() = False Then
+        If Form1.CheckForInternetConnection() = False Then
             If InKeysList = False Then
                 Try
                     Form12.Close()
@@ -180,7 +180,7 @@ If you would like to purchase a new lisense please click the purchase button in 
         Form12.Show()
         Form1.TheCenter(Form12)
         Dim InKeysList As Boolean = False
-        If Form1.CheckForInternetConnectionO() = False Then
+        If Form1.CheckForInternetConnection() = False Then
             For i = 1 To Form1.meshLstL.Count - 1
                 If Form1.meshLstL.Item(i) = MeshedTextBox Then
                     InKeysList = True

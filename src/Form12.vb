@@ -1,0 +1,2 @@
+Public Class Form12
+End Class
