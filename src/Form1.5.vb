@@ -41,11 +41,11 @@ Partial Public Class Form1
         DaysForSubscription = 365
         GTPass = "G-Tickets Users"
 
-        SavedSettings = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\G-Tickets\Saved"
-        GoogleSettingsSource = SavedSettings & "\Profiles\"
-        ProfilesLocation = SavedSettings & "\Users"
-        ProfileZipLocation = SavedSettings & "\Users.zip"
-        GoogleSheetDownloadLocation = SavedSettings & "\Sheets\"
+        SavedSettings = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "G-Tickets", "Saved")
+        GoogleSettingsSource = Path.Combine(SavedSettings, "Profiles") & Path.DirectorySeparatorChar
+        ProfilesLocation = Path.Combine(SavedSettings, "Users")
+        ProfileZipLocation = Path.Combine(SavedSettings, "Users.zip")
+        GoogleSheetDownloadLocation = Path.Combine(SavedSettings, "Sheets") & Path.DirectorySeparatorChar
         If GoogleSettingsProfile = "" Then GoogleSettingsProfile = "Default"
         updateSaveSettingsLocation()
 
