@@ -3,9 +3,9 @@
 # and a fresh home (registry and settings), runs the tests under Xvfb and prints "N passed, N failed".
 set -e
 cd "$(dirname "$0")/.."
-dotnet build tests/GTickets.Tests.vbproj -nologo -v q
-dotnet build stubs/GoogleStandIn/GoogleStandIn.vbproj -nologo -v q
-dotnet build stubs/LicenceStandIn/LicenceStandIn.vbproj -nologo -v q
+for project in tests/GTickets.Tests stubs/GoogleStandIn/GoogleStandIn stubs/LicenceStandIn/LicenceStandIn; do
+    dotnet build "$project.vbproj" -nologo -v q
+done
 work=$(mktemp -d)
 mkdir -p "$work/home" "$work/sheets"
 export MONO_IOMAP=all HOME="$work/home" GTICKETS_SHEETS="$work/sheets"
