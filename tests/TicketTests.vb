@@ -12,11 +12,11 @@ Public Class TicketTests
                    Form1.CheckBox1.Checked = True
                    Assert.True(Form1.DataGridView1.Rows(1).Visible)
 
-                   ' A second profile whose sheet has no status columns yet, after one that has them.
-                   UseProfile("Fresh", Tickets("12/03/2026 13:05,cy@school.example,Cy Dunn,""Wi-Fi drops, every hour"""))
-                   Assert.Equal("Wi-Fi drops, every hour", Form1.DT.Rows(1)(3))
-                   Assert.Equal(4, Form1.CompleteColumnNumber)
-                   Assert.Equal(Tickets().Replace(Header, Header & ",Completed,DateCompleted,Notes"), SheetLines("Fresh")(0))
+                   ' The sample sheet, which has no status columns yet, after a sheet that has them.
+                   UseProfile("Fresh", File.ReadAllText("sample.csv"))
+                   Assert.Equal("Projector shows no picture, lamp blinks", Form1.DT.Rows(1)(4))
+                   Assert.Equal(6, Form1.CompleteColumnNumber)
+                   Assert.EndsWith(",Priority,Completed,DateCompleted,Notes", SheetLines("Fresh")(0))
                End Sub)
     End Sub
 
