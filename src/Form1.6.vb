@@ -12,7 +12,8 @@ Partial Public Class Form1
     End Function
 
     Function Comp_Lc_Nm_with_dash() As String
-        Return Mid(Comp_Lc_Nm(), 1, 5) & "-" & Mid(Comp_Lc_Nm(), 6, 5)
+        Dim licence As String = Comp_Lc_Nm()
+        Return Mid(licence, 1, 5) & "-" & Mid(licence, 6, 5)
     End Function
 
     Sub Save_L_File_Reg(licence As String)
