@@ -692,6 +692,7 @@ Partial Public Class Form1
                     For i = 0 To DTp.Rows.Count - 1
                         GoogleSettingsProfile = DTp.Rows(i)(0).ToString
                         updateSaveSettingsLocation()
+                        AddingTo = GoogleSettingsProfile <> pprofile
                         DownloadUrlDocument(GoogleSheetDownload, GoogleSheetDownloadLocation, GoogleSheetName)
                     Next
                     GoogleSettingsProfile = pprofile
@@ -699,6 +700,7 @@ Partial Public Class Form1
 
                 Catch ex As Exception
                 End Try
+                AddingTo = False
 
             Else
 

@@ -61,7 +61,9 @@ Public Class Form2
             Dim qrCode As New QRCoder.QRCode(qrCodeData)
             Dim qrCodeImage As Bitmap = qrCode.GetGraphic(20)
 
-            qrCodeImage.Save(Form1.GoogleSettings & "QR.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+            Using qrFile As New FileStream(Form1.GoogleSettings & "QR.jpg", FileMode.Create)
+                qrCodeImage.Save(qrFile, System.Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
             Process.Start(Form1.GoogleSettings & "QR.jpg")
         Catch ex As Exception
             MessageBox.Show("An error occurred saving image. Please contact support." & vbCrLf & vbCrLf & ": " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

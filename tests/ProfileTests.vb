@@ -150,6 +150,20 @@ Public Class ProfileTests
     End Sub
 
     <Fact>
+    Sub ShowQRCodeWritesItIntoTheProfileFolderAndBackupThenSucceeds()
+        UI.Run(Sub()
+                   UseProfile("Shown", Sheet)
+                   Answering(Sub() Form1.ShowQRCodeToolStripMenuItem.PerformClick())
+                   Using image = Drawing.Image.FromFile(Path.Combine(Form1.GoogleSettingsSource, "Shown", "QR.jpg"))
+                       Assert.Equal(image.Width, image.Height)
+                   End Using
+                   Assert.DoesNotContain(Directory.GetFiles(Form1.GoogleSettingsSource), Function(name) name.Contains("\"))
+                   Dim said = Answering(Sub() Form1.BackupSettingsToolStripMenuItem.PerformClick(), NewZipPath() & "|Save", "OK")
+                   Assert.Equal("Settings have been successfully saved.", said(1))
+               End Sub)
+    End Sub
+
+    <Fact>
     Sub SaveCurrentTicketSheetDownloadsItWhereChosen()
         UI.Run(Sub()
                    UseProfile("Copy", Sheet)

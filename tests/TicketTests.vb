@@ -142,6 +142,26 @@ Public Class TicketTests
     End Sub
 
     <Fact>
+    Sub RefreshAllProfilesDownloadsTheOthersAndKeepsTheCurrentTickets()
+        UI.Run(Sub()
+                   UseProfile("Other", Tickets("12/01/2026 08:15,ann@school.example,Ann Lee,Projector is dark"))
+                   UseProfile("Current", Tickets("12/02/2026 10:40,bob@school.example,Bob Ray,Printer out of toner"))
+                   Form1.CheckBox8.Checked = True
+                   File.AppendAllText(Path.Combine(Sheets, "Other.csv"), vbCrLf & "12/04/2026 09:00,dan@school.example,Dan Oz,Mouse is broken,,,")
+                   Dim otherLocal = Path.Combine(Form1.GoogleSheetDownloadLocation, "Other.csv")
+                   Dim interval = Form1.Timer1.Interval
+                   Form1.Timer1.Interval = 100
+                   Form1.Timer1.Start()
+                   Pump(Function() File.ReadAllText(otherLocal).Contains("Mouse is broken"))
+                   Form1.Timer1.Interval = interval
+                   Assert.Contains("Mouse is broken", File.ReadAllText(otherLocal))
+                   Assert.Equal("Current", Form1.GoogleSettingsProfile)
+                   Assert.Equal(2, Form1.DT.Rows.Count)
+                   Assert.Equal("Printer out of toner", Form1.DT.Rows(1)(3))
+               End Sub)
+    End Sub
+
+    <Fact>
     Sub TheTrackBarSetsTheFontSize()
         UI.Run(Sub()
                    Start()
