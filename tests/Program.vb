@@ -119,6 +119,17 @@ Module Program
     End Function
 
     ''' <summary>
+    ''' Lets Form1's refresh timer tick every 100 ms until done or 10 s, then gives it back its interval.
+    ''' </summary>
+    Sub Tick(done As Func(Of Boolean))
+        Dim interval = Form1.Timer1.Interval
+        Form1.Timer1.Interval = 100
+        Form1.Timer1.Start()
+        Pump(done)
+        Form1.Timer1.Interval = interval
+    End Sub
+
+    ''' <summary>
     ''' Lets the message loop run, as it does between the user's actions, until done or 10 s.
     ''' </summary>
     Sub Pump(done As Func(Of Boolean))

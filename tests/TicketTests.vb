@@ -130,11 +130,7 @@ Public Class TicketTests
                    Dim played As New StringWriter()
                    Dim standardOutput = Console.Out
                    Console.SetOut(played)
-                   Dim interval = Form1.Timer1.Interval
-                   Form1.Timer1.Interval = 100
-                   Form1.Timer1.Start()
-                   Pump(Function() Form1.DT.Rows.Count = 3)
-                   Form1.Timer1.Interval = interval
+                   Tick(Function() Form1.DT.Rows.Count = 3)
                    Console.SetOut(standardOutput)
                    Assert.Equal("Mouse is broken", Form1.DT.Rows(2)(3))
                    Assert.Contains("played " & Application.StartupPath & "\mixkit-uplifting-bells-notification-938.wav", played.ToString())
@@ -149,11 +145,7 @@ Public Class TicketTests
                    Form1.CheckBox8.Checked = True
                    File.AppendAllText(Path.Combine(Sheets, "Other.csv"), vbCrLf & "12/04/2026 09:00,dan@school.example,Dan Oz,Mouse is broken,,,")
                    Dim otherLocal = Path.Combine(Form1.GoogleSheetDownloadLocation, "Other.csv")
-                   Dim interval = Form1.Timer1.Interval
-                   Form1.Timer1.Interval = 100
-                   Form1.Timer1.Start()
-                   Pump(Function() File.ReadAllText(otherLocal).Contains("Mouse is broken"))
-                   Form1.Timer1.Interval = interval
+                   Tick(Function() File.ReadAllText(otherLocal).Contains("Mouse is broken"))
                    Assert.Contains("Mouse is broken", File.ReadAllText(otherLocal))
                    Assert.Equal("Current", Form1.GoogleSettingsProfile)
                    Assert.Equal(2, Form1.DT.Rows.Count)
