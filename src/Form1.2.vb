@@ -46,7 +46,7 @@ Partial Public Class Form1
         Next
 
         ' Timer1 is stopped and AddingTo is set while the header columns are written and the sheet
-        ' is downloaded again.
+        ' is downloaded again; the table is then read again with the new headers.
         If CompleteFound = False Then
             Timer1.Stop()
             AddingTo = True
@@ -54,6 +54,11 @@ Partial Public Class Form1
             DownloadUrlDocument(GoogleSheetDownload, GoogleSheetDownloadLocation, GoogleSheetName)
             AddingTo = False
             Timer1.Start()
+            dataTable.Clear()
+            dataTable.Columns.Clear()
+            Using myDataAdapter = New OleDbDataAdapter("select * from [" & GoogleSheetName & "]", myConnection)
+                myDataAdapter.Fill(dataTable)
+            End Using
         End If
 
 
@@ -694,6 +699,7 @@ Partial Public Class Form1
         Try
             Dim result20000 = SendEmail(SendToVar, SEA_DefaultSubject, SEA_DecaultBody)
             System.Threading.Thread.Sleep(1000)
+            If Not result20000 Then Return False
         Catch ex As Exception
             Return False
         End Try
@@ -722,6 +728,8 @@ Partial Public Class Form1
             Mail.Subject = Subject
             Mail.Body = Body
             SMTP.Send(Mail)
+            Mail.Dispose()
+            SMTP.Dispose()
             Return True
         Catch ex As Exception
             Return False

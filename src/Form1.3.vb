@@ -85,8 +85,9 @@ Partial Public Class Form1
         Next
     End Sub
     ''' <summary>
-    ''' Deletes the whole target folder before extracting. A failed delete aborts with nothing
-    ''' changed, but a failed extraction leaves the folder empty.
+    ''' Deletes the whole target folder before extracting. A file that does not open as a zip, or a
+    ''' failed delete, aborts with nothing changed; an extraction that fails after that leaves the
+    ''' folder empty.
     ''' </summary>
     Sub ReplaceDirectoryWithZip(googleSettingsPath As String)
         Using openFileDialog As New OpenFileDialog()
@@ -98,6 +99,12 @@ Partial Public Class Form1
                     MessageBox.Show("The selected zip file does Not exist.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End If
+                Try
+                    System.IO.Compression.ZipFile.OpenRead(zipFilePath).Dispose()
+                Catch ex As Exception
+                    MessageBox.Show($"An error occurred while extracting the zip file: {ex.Message}", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End Try
 
                 If Directory.Exists(googleSettingsPath) Then
                     Try

@@ -279,7 +279,7 @@ Partial Public Class Form1
             Dim newFileSize As Long = GetDownloadSize_2(url)
             Dim oldFileSize As Long = GetFileSize(IO.Path.Combine(saveLocation, fileName))
 
-            If (newFileSize > oldFileSize) Then
+            If (newFileSize <> oldFileSize) Then
                 Using Client As New Net.WebClient()
                     Client.DownloadFile(url, tempFile)
                 End Using
@@ -415,7 +415,7 @@ Partial Public Class Form1
         Dim outstr As String = ""
 
         For Each c As Char In str.ToUpper()
-            outstr = (Asc(c) - Asc("A")).ToString("00")
+            outstr = (If(outstr = "", 0, (outstr + 1) * 26) + Asc(c) - Asc("A")).ToString("00")
         Next
 
         Return outstr

@@ -170,7 +170,7 @@ Partial Class Form2
         '
         'TextBox7
         '
-        Me.TextBox7.Location = New System.Drawing.Point(726, 174)
+        Me.TextBox7.Location = New System.Drawing.Point(726, 145)
         Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(36, 20)
         Me.TextBox7.TabIndex = 12

@@ -33,6 +33,10 @@ Public Class Form2
                     Process.Start(saveFileDialog.FileName)
                 End If
             End Using
+            qrCodeImage.Dispose()
+            qrCode.Dispose()
+            qrCodeData.Dispose()
+            qrGenerator.Dispose()
 
         Catch ex As Exception
             MessageBox.Show("An error occurred saving image. Please contact support." & vbCrLf & vbCrLf & ": " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -64,6 +68,10 @@ Public Class Form2
             Using qrFile As New FileStream(Form1.GoogleSettings & "QR.jpg", FileMode.Create)
                 qrCodeImage.Save(qrFile, System.Drawing.Imaging.ImageFormat.Jpeg)
             End Using
+            qrCodeImage.Dispose()
+            qrCode.Dispose()
+            qrCodeData.Dispose()
+            qrGenerator.Dispose()
             Process.Start(Form1.GoogleSettings & "QR.jpg")
         Catch ex As Exception
             MessageBox.Show("An error occurred saving image. Please contact support." & vbCrLf & vbCrLf & ": " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

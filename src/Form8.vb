@@ -9,8 +9,9 @@ Public Class Form8
         ' val must lie within Minimum..Maximum, or setting Value throws.
         If (ProgressBar1.InvokeRequired) Then
             ProgressBar1.Invoke(New Action(Sub()
-                                               ProgressBar1.Value = PercentProgress
+                                               PerUp(val)
                                            End Sub))
+            Exit Sub
         Else
             ProgressBar1.Value = PercentProgress
         End If

@@ -21,6 +21,7 @@ Public Class ProfileTests
                    Assert.Equal("", settings.TextBox1.Text)
                    settings.TextBox13.Text = "Created"
                    settings.TextBox1.Text = G_Tickets.My.MySettings.Default.GoogleSheetsAddress & "Created/edit?usp=sharing"
+                   Assert.False(settings.TextBox7.Bounds.IntersectsWith(settings.TextBox8.Bounds))
                    settings.TextBox7.Text = "2525"
                    settings.Button1.PerformClick()
                    Assert.True(settings.IsDisposed)
@@ -120,6 +121,12 @@ Public Class ProfileTests
                    Assert.Equal("Zip file successfully extracted to the target directory.", said(1))
                    Assert.Equal("Help Desk", Setting("Saved", "SEA_FromName"))
                    Assert.False(Directory.Exists(Form1.GoogleSettingsSource & "Later"))
+
+                   Dim notAZip = NewZipPath()
+                   File.WriteAllText(notAZip, "not a zip")
+                   said = Answering(Sub() Form1.LoadSettingsFromFileToolStripMenuItem.PerformClick(), notAZip & "|Open", "OK")
+                   Assert.StartsWith("An error occurred while extracting the zip file", said(1))
+                   Assert.Equal("Help Desk", Setting("Saved", "SEA_FromName"))
                End Sub)
     End Sub
 

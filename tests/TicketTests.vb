@@ -17,6 +17,14 @@ Public Class TicketTests
                    Assert.Equal("Projector shows no picture, lamp blinks", Form1.DT.Rows(1)(4))
                    Assert.Equal(6, Form1.CompleteColumnNumber)
                    Assert.EndsWith(",Priority,Completed,DateCompleted,Notes", SheetLines("Fresh")(0))
+
+                   ' Completed tickets hidden while a sheet without status columns is read.
+                   Form1.CheckBox1.Checked = True
+                   File.Copy("sample.csv", Path.Combine(Sheets, "Fresh.csv"), True)
+                   File.Copy("sample.csv", Form1.GoogleSheetDownloadLocation & "Fresh.csv", True)
+                   Form1.updateSaveSettingsLocation()
+                   Form1.CheckBox1.Checked = False
+                   Assert.Equal("Completed", Form1.DT.Rows(0)(6))
                End Sub)
     End Sub
 
@@ -61,6 +69,16 @@ Public Class TicketTests
                    SelectCell(2, 0)
                    Raise(Form1.Button1, "OnClick")
                    Assert.Equal("", SheetLines("Submit")(2).Split(","c)(4))
+
+                   ' The progress window also takes its reports from another thread.
+                   Dim progress = G_Tickets.My.MyProject.Forms.Form8
+                   progress.Show()
+                   Control.CheckForIllegalCrossThreadCalls = True
+                   Dim report = Threading.Tasks.Task.Run(Sub() progress.PerUp(50))
+                   Pump(Function() report.IsCompleted)
+                   Control.CheckForIllegalCrossThreadCalls = False
+                   report.Wait()
+                   progress.Close()
                End Sub)
     End Sub
 
@@ -134,6 +152,11 @@ Public Class TicketTests
                    Console.SetOut(standardOutput)
                    Assert.Equal("Mouse is broken", Form1.DT.Rows(2)(3))
                    Assert.Contains("played " & Application.StartupPath & "\mixkit-uplifting-bells-notification-938.wav", played.ToString())
+
+                   ' A row removed from the sheet, which shrinks it.
+                   File.WriteAllLines(Path.Combine(Sheets, "Timer.csv"), SheetLines("Timer").Take(2))
+                   Tick(Function() Form1.DT.Rows.Count = 2)
+                   Assert.Equal(2, Form1.DT.Rows.Count)
                End Sub)
     End Sub
 
