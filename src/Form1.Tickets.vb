@@ -27,7 +27,6 @@ Partial Public Class Form1
         ' keeps the sheet's header as row 0, which is why row 0 is scanned for "Completed" and
         ' data loops start at 1.
         Dim myConnection As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & myPath & ";Extended Properties=""text;HDR=No;FMT=Delimited"";"
-        Dim csvTable As New DataTable
         Using myDataAdapter = New OleDbDataAdapter("select * from [" & GoogleSheetName & "]", myConnection)
             myDataAdapter.Fill(dataTable)
         End Using
@@ -71,17 +70,16 @@ Partial Public Class Form1
 
 
         'Now hide the ones that are complete
-        Dim GL As New List(Of Integer)
-        GL.Clear()
+        Dim hiddenRows As New List(Of Integer)
         ' With CheckBox1 checked, completed rows stay visible. Row 0, the header, is never hidden.
         If CheckBox1.Checked = False Then
             For counter As Integer = 1 To dataTable.Rows.Count - 1
                 If dataTable.Rows(counter).Item(ColCounter).ToString = "Completed" Then
-                    GL.Add(counter)
+                    hiddenRows.Add(counter)
                 End If
             Next
         End If
-        GL.Reverse()
+        hiddenRows.Reverse()
 
         'Bind and fill!
         Dim bs As New BindingSource
@@ -89,9 +87,9 @@ Partial Public Class Form1
         DataGridView1.DataSource = bs
 
         ' Rows can be hidden only after DataSource is set, because grid rows exist only after
-        ' binding. GL holds DT row indexes, so grid rows must follow DT order.
-        For counter As Integer = 0 To GL.Count - 1
-            DataGridView1.Rows(GL(counter)).Visible = False
+        ' binding. hiddenRows holds DT row indexes, so grid rows must follow DT order.
+        For counter As Integer = 0 To hiddenRows.Count - 1
+            DataGridView1.Rows(hiddenRows(counter)).Visible = False
         Next
 
             ' When BobMarlies is True, every visible row after the fifth has columns from 1 onward
@@ -141,7 +139,7 @@ Partial Public Class Form1
             Dim PrintString As String = GoogleSheetChangeCompleteURL & "0;" & columnNum & ";" & "Completed"
             Dim completeResult As System.IO.Stream = GoogleAPIWebclient.OpenRead(PrintString)
             Dim completeReader As New System.IO.StreamReader(completeResult)
-            Dim completeReturnString As String = completeReader.ReadToEnd()
+            completeReader.ReadToEnd()
             completeReader.Close()
         Catch ex As Exception
 
@@ -149,11 +147,10 @@ Partial Public Class Form1
 
         Try
             Dim GoogleAPIWebclient As New System.Net.WebClient()
-            Dim currentDateTime As String = String.Format("{0:dd/MM/yyyy HH:mm:ss}", DateTime.Now)
             Dim PrintString As String = GoogleSheetChangeCompleteURL & "0;" & columnNum + 1 & ";" & ConvertToHtmlStyleCode("DateCompleted")
             Dim dateResult As System.IO.Stream = GoogleAPIWebclient.OpenRead(PrintString)
             Dim dateReader As New System.IO.StreamReader(dateResult)
-            Dim dateReturnString As String = dateReader.ReadToEnd()
+            dateReader.ReadToEnd()
             dateReader.Close()
         Catch ex As Exception
 
@@ -163,7 +160,7 @@ Partial Public Class Form1
             Dim PrintString As String = GoogleSheetChangeCompleteURL & "0;" & columnNum + 2 & ";" & ConvertToHtmlStyleCode("Notes")
             Dim noteResult As System.IO.Stream = GoogleAPIWebclient.OpenRead(PrintString)
             Dim noteReader As New System.IO.StreamReader(noteResult)
-            Dim noteReturnString As String = noteReader.ReadToEnd()
+            noteReader.ReadToEnd()
             noteReader.Close()
         Catch ex As Exception
 
@@ -182,7 +179,7 @@ Partial Public Class Form1
             Dim PrintString As String = GoogleSheetChangeCompleteURL & row & ";" & col & ";" & completeString
             Dim GoogleResult As System.IO.Stream = GoogleAPIWebclient.OpenRead(PrintString)
             Dim GoogleReader As New System.IO.StreamReader(GoogleResult)
-            Dim ReturnString As String = GoogleReader.ReadToEnd()
+            GoogleReader.ReadToEnd()
             GoogleReader.Close()
         Catch ex As Exception
 
@@ -197,7 +194,7 @@ Partial Public Class Form1
             Dim PrintString As String = GoogleSheetChangeCompleteURL & row & ";" & CompleteColumnNumber & ";" & completeString
             Dim GoogleResult As System.IO.Stream = GoogleAPIWebclient.OpenRead(PrintString)
             Dim GoogleReader As New System.IO.StreamReader(GoogleResult)
-            Dim ReturnString As String = GoogleReader.ReadToEnd()
+            GoogleReader.ReadToEnd()
             GoogleReader.Close()
         Catch ex As Exception
 
@@ -211,7 +208,7 @@ Partial Public Class Form1
             Dim currentDateTime As String = String.Format("{0:dd/MM/yyyy HH:mm:ss}", DateTime.Now)
             Dim GoogleResult As System.IO.Stream = GoogleAPIWebclient.OpenRead(GoogleSheetChangeCompleteURL & row & ";" & CompleteDateNumber & ";" & currentDateTime)
             Dim GoogleReader As New System.IO.StreamReader(GoogleResult)
-            Dim ReturnString As String = GoogleReader.ReadToEnd()
+            GoogleReader.ReadToEnd()
             GoogleReader.Close()
         Catch ex As Exception
 
@@ -225,7 +222,7 @@ Partial Public Class Form1
             Dim GoogleAPIWebclient As New System.Net.WebClient()
             Dim GoogleResult As System.IO.Stream = GoogleAPIWebclient.OpenRead(GoogleSheetChangeCompleteURL & row & ";" & CompleteNotesNumber & ";" & ConvertToHtmlStyleCode(note))
             Dim GoogleReader As New System.IO.StreamReader(GoogleResult)
-            Dim ReturnString As String = GoogleReader.ReadToEnd()
+            GoogleReader.ReadToEnd()
             GoogleReader.Close()
         Catch ex As Exception
 
@@ -339,31 +336,29 @@ Partial Public Class Form1
         progressbarUpdate(60)
         'EMAIL ADMINS COMPLETION-------------------------------------------------
         If CheckBox9.Checked Then
-            Dim smiggl99 = ""
-
-            smiggl99 = "New updated ticket information on " & GoogleSettingsProfile & " - " & currentDateTime & vbNewLine & "-------------------------------------" & vbNewLine & vbNewLine
+            Dim adminBody = "New updated ticket information on " & GoogleSettingsProfile & " - " & currentDateTime & vbNewLine & "-------------------------------------" & vbNewLine & vbNewLine
 
             For I = 0 To DT2.Rows.Count - 1
-                smiggl99 = smiggl99 & DT2.Rows.Item(I)(0).ToString & vbTab & "|" & vbTab & DT2.Rows.Item(I)(1).ToString & vbNewLine
+                adminBody = adminBody & DT2.Rows.Item(I)(0).ToString & vbTab & "|" & vbTab & DT2.Rows.Item(I)(1).ToString & vbNewLine
             Next
 
-            smiggl99 = smiggl99 & vbNewLine & "-------------------------------------" & vbNewLine & vbNewLine & PerformingNotes
+            adminBody = adminBody & vbNewLine & "-------------------------------------" & vbNewLine & vbNewLine & PerformingNotes
 
             Timer1.Stop()
             progressbarUpdate(80)
-            Dim susubject = "Completed ticket on " & ProgramName & " " & GoogleSettingsProfile & "'s profile."
+            Dim adminSubject = "Completed ticket on " & ProgramName & " " & GoogleSettingsProfile & "'s profile."
             If CheckBox2.Checked Then
-                Dim result99 = SendEmail(AdminEmail1, susubject, smiggl99)
+                SendEmail(AdminEmail1, adminSubject, adminBody)
                 ' Each Sleep blocks the UI for 8 seconds after admin emails 1 and 2. There is no
                 ' pause after the third.
                 System.Threading.Thread.Sleep(8000)
             End If
             If CheckBox3.Checked Then
-                Dim result99 = SendEmail(AdminEmail2, susubject, smiggl99)
+                SendEmail(AdminEmail2, adminSubject, adminBody)
                 System.Threading.Thread.Sleep(8000)
             End If
             If CheckBox4.Checked Then
-                Dim result99 = SendEmail(AdminEmail3, susubject, smiggl99)
+                SendEmail(AdminEmail3, adminSubject, adminBody)
             End If
 
         End If
@@ -462,9 +457,7 @@ Partial Public Class Form1
         DataGridView2.DataSource = Nothing
         DT2.Clear()
 
-        Dim pasteclip As String = ""
         Dim BodString As String = ""
-        Dim VarString As String = ""
 
 
         Try
@@ -479,34 +472,31 @@ Partial Public Class Form1
                 TextBox1.Text = Label4.Text
                 If DT.Rows(DataGridView1.CurrentCell.RowIndex).Item(CompleteColumnNumber).ToString = "Completed" Then
                     Label4.Text = Label4.Text & vbNewLine & vbNewLine & "COMPLETED" & vbNewLine & vbNewLine & "Date Completed: " & DT.Rows(DataGridView1.CurrentCell.RowIndex).Item(CompleteDateNumber).ToString
-                    Label4.ForeColor = System.Drawing.Color.FromName("Red")
+                    Label4.ForeColor = Color.Red
                     Button1.Text = "Undo Completion"
                 Else
-                    Label4.ForeColor = System.Drawing.Color.FromName("Black")
+                    Label4.ForeColor = Color.Black
                     Button1.Text = "Submit Completion"
                 End If
 
                 For I = 0 To DT.Columns.Count - 1
 
-                    Dim temp_val = ""
-                    temp_val = DT.Rows(DataGridView1.CurrentCell.RowIndex).Item(I).ToString
-                    pasteclip = pasteclip & temp_val & ","
+                    Dim cellValue = DT.Rows(DataGridView1.CurrentCell.RowIndex).Item(I).ToString
                     ' Only values longer than two characters go into DT2 and the email body, so
                     ' short values such as "No" are left out.
-                    If temp_val.Length > 2 Then
+                    If cellValue.Length > 2 Then
 
-                        Dim VarString_Small = ""
                         ' Headers are cut to 50 characters. The body version is padded to 50 so
                         ' the values line up; DT2 gets the unpadded header.
-                        VarString_Small = Mid(DT.Rows(0).Item(I).ToString, 1, 50)
+                        Dim header = Mid(DT.Rows(0).Item(I).ToString, 1, 50)
 
-                        DT2.Rows.Add(VarString_Small, temp_val)
+                        DT2.Rows.Add(header, cellValue)
 
-                        While (VarString_Small.Length < 50)
-                            VarString_Small = VarString_Small & " "
+                        While (header.Length < 50)
+                            header = header & " "
                         End While
 
-                        BodString = BodString & VarString_Small & ": " & vbTab & temp_val & vbNewLine
+                        BodString = BodString & header & ": " & vbTab & cellValue & vbNewLine
 
                     End If
                 Next
@@ -549,9 +539,8 @@ Partial Public Class Form1
         Application.DoEvents()
 
         Dim row As Integer = DataGridView1.CurrentCell.RowIndex
-        Dim col As Integer = DataGridView1.CurrentCell.ColumnIndex
         ' The notes cell is replaced, not appended to.
-        SendNote(DataGridView1.CurrentCell.RowIndex, TextBox1.Text)
+        SendNote(row, TextBox1.Text)
         TextBox1.Text = ""
         Timer1.Stop()
         deleteGoogleSheetFile()
@@ -577,8 +566,6 @@ Partial Public Class Form1
 
         progressbarUpdate(0)
 
-        Dim row As Integer = DataGridView1.CurrentCell.RowIndex
-        Dim col As Integer = DataGridView1.CurrentCell.ColumnIndex
         Dim AppendString As String = ""
         Dim currentDateTime As String = String.Format("{0:dd/MM/yyyy HH:mm:ss}", DateTime.Now)
 
@@ -606,17 +593,17 @@ Partial Public Class Form1
 
         If CheckBox2.Checked Then
 
-            Dim result23 = SendEmail(AdminEmail1, MailSubjectString, MailStringBody)
+            SendEmail(AdminEmail1, MailSubjectString, MailStringBody)
             System.Threading.Thread.Sleep(8000)
         End If
         If CheckBox3.Checked Then
 
-            Dim result23 = SendEmail(AdminEmail2, MailSubjectString, MailStringBody)
+            SendEmail(AdminEmail2, MailSubjectString, MailStringBody)
             System.Threading.Thread.Sleep(8000)
         End If
         If CheckBox4.Checked Then
 
-            Dim result23 = SendEmail(AdminEmail3, MailSubjectString, MailStringBody)
+            SendEmail(AdminEmail3, MailSubjectString, MailStringBody)
             ' Unlike Button1, this also pauses after the third admin email.
             System.Threading.Thread.Sleep(8000)
         End If
@@ -643,7 +630,6 @@ Partial Public Class Form1
     Public Function SendText(Number As Double, Message As String) As Boolean
 
         Dim TextList As New List(Of String)
-        TextList.Clear()
 
 
         If Not Message = "" Then
@@ -697,9 +683,9 @@ Partial Public Class Form1
         Next
 
         Try
-            Dim result20000 = SendEmail(SendToVar, SEA_DefaultSubject, SEA_DecaultBody)
+            Dim sent = SendEmail(SendToVar, SEA_DefaultSubject, SEA_DecaultBody)
             System.Threading.Thread.Sleep(1000)
-            If Not result20000 Then Return False
+            If Not sent Then Return False
         Catch ex As Exception
             Return False
         End Try
@@ -720,7 +706,6 @@ Partial Public Class Form1
             SMTP.Port = SEA_Port
             SMTP.Host = SEA_ServerName_smtp
 
-            Mail = New MailMessage()
             ' MailAddress parses "Name <address>" into a display name and an address.
             Mail.From = New MailAddress(SEA_FromName & " " & "<" & SEA_EmailAddress & ">")
             ' To.Add accepts a comma-separated list, as built by PullEmails and SendText.
@@ -834,29 +819,28 @@ Partial Public Class Form1
         End If
         Directory.CreateDirectory(ProfilesLocation)
 
-        Dim VarPassword = GTPass
         Dim entry As ZipEntry
         ' Any extraction error ends the loop silently and leaves whatever was already written.
         Try
             Using zipStream = New ZipInputStream(File.OpenRead(zipFilePath))
                 ' The password must be set before the first GetNextEntry call, or encrypted
                 ' entries cannot be read.
-                zipStream.Password = VarPassword
+                zipStream.Password = GTPass
                 ' InlineAssignHelper assigns entry and returns it, so the loop reads and tests the
                 ' next entry in one expression; it ends when GetNextEntry returns Nothing.
                 While Not InlineAssignHelper(entry, zipStream.GetNextEntry()) Is Nothing
 
-                    Dim VarEntryName As String = entry.Name
+                    Dim entryName As String = entry.Name
                     ' Only the first path segment is stripped: "Profiles/a/b.txt" becomes
                     ' "a/b.txt". A bare folder entry such as "Profiles/" becomes empty and is
                     ' skipped below.
-                    If VarEntryName.Contains("/") Then
-                        VarEntryName = VarEntryName.Substring(VarEntryName.IndexOf("/") + 1)
+                    If entryName.Contains("/") Then
+                        entryName = entryName.Substring(entryName.IndexOf("/") + 1)
                     End If
-                    If String.IsNullOrEmpty(VarEntryName) Then
+                    If String.IsNullOrEmpty(entryName) Then
                         Continue While
                     End If
-                    Dim filePath = Path.Combine(ProfilesLocation, VarEntryName)
+                    Dim filePath = Path.Combine(ProfilesLocation, entryName)
                     ' Entries whose combined path resolves outside ProfilesLocation, such as
                     ' "..\x.txt", are skipped and not written.
                     If Not IsInsideFolder(ProfilesLocation, filePath) Then

@@ -322,20 +322,19 @@ Partial Public Class Form1
                     Timer1.Stop()
 
                     Dim BodSub As String = "Updated ticket information on " & ProgramName & " " & GoogleSettingsProfile & "'s profile."
-                    Dim BodBod As String = BodStringForAdminEmail
 
                     If CheckBox2.Checked Then
-                        Dim resemail1 As Boolean = SendEmail(AdminEmail1, BodSub, BodString)
+                        SendEmail(AdminEmail1, BodSub, BodString)
                         System.Threading.Thread.Sleep(8000)
                     End If
 
                     If CheckBox3.Checked Then
-                        Dim resemail2 As Boolean = SendEmail(AdminEmail2, BodSub, BodString)
+                        SendEmail(AdminEmail2, BodSub, BodString)
                         System.Threading.Thread.Sleep(8000)
                     End If
 
                     If CheckBox4.Checked Then
-                        Dim resemail3 As Boolean = SendEmail(AdminEmail3, BodSub, BodString)
+                        SendEmail(AdminEmail3, BodSub, BodString)
                     End If
 
                 End If
@@ -411,10 +410,9 @@ Partial Public Class Form1
     End Function
 
     Function LetterToNumber(ByVal ColumnLetter As String) As Integer
-        Dim str As String = ColumnLetter
         Dim outstr As String = ""
 
-        For Each c As Char In str.ToUpper()
+        For Each c As Char In ColumnLetter.ToUpper()
             outstr = (If(outstr = "", 0, (outstr + 1) * 26) + Asc(c) - Asc("A")).ToString("00")
         Next
 
@@ -422,11 +420,11 @@ Partial Public Class Form1
     End Function
 
     Sub ConvertSheetToDownload()
-        Dim part1 = My.Settings.GoogleSheetsAddress
-        Dim part3 = "/edit?usp=sharing"
-        GoogleSheetDownload = Replace(GoogleSheetURL, part1, "")
-        GoogleSheetDownload = Replace(GoogleSheetDownload, part3, "")
-        GoogleSheetDownload = My.Settings.GoogleSheetsAddress & GoogleSheetDownload & "/export?format=csv"
+        Dim sheetsAddress = My.Settings.GoogleSheetsAddress
+        Dim editSuffix = "/edit?usp=sharing"
+        GoogleSheetDownload = Replace(GoogleSheetURL, sheetsAddress, "")
+        GoogleSheetDownload = Replace(GoogleSheetDownload, editSuffix, "")
+        GoogleSheetDownload = sheetsAddress & GoogleSheetDownload & "/export?format=csv"
 
     End Sub
 
@@ -446,8 +444,6 @@ Partial Public Class Form1
         Form12.BringToFront()
 
         Pullfrommeshlstl()
-
-        Dim cmdArgs As String() = System.Environment.GetCommandLineArgs()
 
         Set_Reg_default()
         Pull_Reg()
@@ -520,7 +516,6 @@ Partial Public Class Form1
             MarleyWindow()
         End If
 
-        'My custom code
         Timer1.Enabled = True
         Timer1.Start()
 
