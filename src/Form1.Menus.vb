@@ -510,7 +510,7 @@ Partial Public Class Form1
         ' cell this throws, and the wait cursor is not restored.
         If LoggedIn = False Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
-        SendValueToSheet(CStr(DataGridView1.CurrentCell.RowIndex), CStr(DataGridView1.CurrentCell.ColumnIndex), (""))
+        SendValueToSheet(DataGridView1.CurrentCell.RowIndex, DataGridView1.CurrentCell.ColumnIndex, "")
         deleteGoogleSheetFile()
         Me.Cursor = Cursors.Default
     End Sub
@@ -534,7 +534,6 @@ Partial Public Class Form1
         Label6.Text = "Not Logged In"
         DT.Clear()
         LoggedIn = False
-        DT.Clear()
         DataGridView1.Update()
     End Sub
 
@@ -542,7 +541,7 @@ Partial Public Class Form1
         If LoggedIn = False Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         ' The text box is cleared only after the value has been sent.
-        SendValueToSheet(CStr(DataGridView1.CurrentCell.RowIndex), CStr(DataGridView1.CurrentCell.ColumnIndex), ((TextBox1.Text)))
+        SendValueToSheet(DataGridView1.CurrentCell.RowIndex, DataGridView1.CurrentCell.ColumnIndex, TextBox1.Text)
         deleteGoogleSheetFile()
         TextBox1.Text = ""
         Me.Cursor = Cursors.Default
@@ -590,9 +589,8 @@ Partial Public Class Form1
     End Sub
     Private Sub AdjustColumnWidths()
         Try
-            ' The backslash is integer division, so Math.Round has nothing to round: a width of
-            ' 503 gives 100, and the columns become 200 and 300.
-            Dim column_width As Integer = Convert.ToInt32(Math.Round(DataGridView2.Width \ 5, 0))
+            ' A width of 503 gives 100, and the columns become 200 and 300.
+            Dim column_width As Integer = DataGridView2.Width \ 5
             DataGridView2.Columns(0).Width = column_width * 2
             DataGridView2.Columns(1).Width = column_width * 3
         Catch ex As Exception

@@ -46,14 +46,14 @@ Partial Public Class Form1
         Else
             ' Timer1 is started again on both paths, so it is running when this handler ends, even
             ' if login fails.
-            Timer1.Stop() 'stopping the timer for now 
+            Timer1.Stop()
             If LoggedIn = True Then
                 UpdateAllInForm1()
                 Timer1.Start()
             Else
                 MsgBox("You must first be logged in to access this.")
             End If
-            Timer1.Start() 'start the timer for now.
+            Timer1.Start()
         End If
     End Sub
 
@@ -63,10 +63,8 @@ Partial Public Class Form1
     ''' restarted at the end, it runs afterwards even if it was stopped before the call.
     ''' </summary>
     Sub UpdateAllInForm1()
-        'stop trigger 
-        Timer1.Stop() 'stopping the timer for now 
+        Timer1.Stop()
 
-        'triggers 
         updateTheFontSize()
         UpdateProfileList()
         updateSaveSettingsLocation()
@@ -79,8 +77,7 @@ Partial Public Class Form1
         ConvertSheetToDownload()
         UpdateDT()
 
-        'start trigger 
-        Timer1.Start() 'start the timer for now.
+        Timer1.Start()
     End Sub
 
     Private Sub DeleteGTicketsProfileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteGTicketsProfileToolStripMenuItem.Click
