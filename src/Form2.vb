@@ -167,8 +167,8 @@ Public Class Form2
             Exit Sub
         End If
 
-        ' Only one of b1 and b2 gets set. b1 is for editing an existing profile and b2 for a new
-        ' one, and the other stays False.
+        ' Only one of renamed and created gets set. renamed is for editing an existing profile and
+        ' created for a new one, and the other stays False.
         If CreatingNew Then
             ' Check the directory name is not already in use
             If IsDirectoryNameValidAndAvailable(TextBox13.Text) = False Then
@@ -185,8 +185,8 @@ Public Class Form2
         ' screen, not what was loaded.
         UpdateFormDec()
         ' Initialize boolean variables
-        Dim b1 As Boolean = False
-        Dim b2 As Boolean = False
+        Dim renamed As Boolean = False
+        Dim created As Boolean = False
 
         Dim dir_origin As String = Form1.GoogleSettings
         ' GoogleSettingsSource is joined without a separator, so it has to end in a backslash. The
@@ -198,17 +198,17 @@ Public Class Form2
             ' This comparison is case-sensitive. A name that differs only in letter case is not
             ' equal here, so it goes to RenameDirectory.
             If Not dir_origin = dir_destination Then
-                b1 = RenameDirectory(Form1.GoogleSettings, Form1.GoogleSettingsSource & TextBox13.Text & "\")
+                renamed = RenameDirectory(Form1.GoogleSettings, Form1.GoogleSettingsSource & TextBox13.Text & "\")
             Else
-                b1 = True
+                renamed = True
             End If
         Else
             ' This returns False if the folder already exists. IsDirectoryNameValidAndAvailable
             ' has already rejected existing names, so False here normally means creation failed.
-            b2 = CreateDirectoryIfNotExists(Form1.GoogleSettingsSource & TextBox13.Text & "\")
+            created = CreateDirectoryIfNotExists(Form1.GoogleSettingsSource & TextBox13.Text & "\")
         End If
         ' Check the condition
-        If b2 Or b1 Then
+        If created Or renamed Then
             ' GoogleSettings must point at the new folder before the OverwriteFile calls, because
             ' every settings file below is written under it.
             Form1.GoogleSettings = Form1.GoogleSettingsSource & TextBox13.Text & "\"

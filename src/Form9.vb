@@ -279,7 +279,7 @@ If you would like to purchase a new lisense please click the purchase button in 
         cmd.Start()
     End Sub
 
-    Private Sub Form5_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Form9_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
     End Sub
 End Class
