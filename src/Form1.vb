@@ -630,8 +630,8 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Sub LogginIn(ByVal user As String, ByVal In_T__orOut_F As Boolean)
-        If In_T__orOut_F = True Then
+    Sub LogginIn(ByVal user As String, ByVal loggingIn As Boolean)
+        If loggingIn = True Then
             Label6.Text = user
             LoggedIn = True
         Else
